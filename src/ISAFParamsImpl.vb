@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports SAFTypeLib
+Imports Mellaria.SAF.SAFParamsTypeLib
 Imports System.Runtime.InteropServices
 
 <ClassInterface(ClassInterfaceType.AutoDual), _

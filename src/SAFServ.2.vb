@@ -9,7 +9,7 @@ Partial Public Class SAFServ
     Implements ISAFServer
 
 
-    Private Function SAFInit(ByVal dataSource As String, Optional ByVal user As String = "", Optional ByVal info As String = "", Optional ByVal exclusiveOpen As Boolean = False, Optional ByVal dbType As DBTypeEnum = DBTypeEnum.JET) As Boolean Implements ISAFServer.SAFInit
+    Private Function ISAFServer_SAFInit(ByVal dataSource As String, Optional ByVal user As String = "", Optional ByVal info As String = "", Optional ByVal exclusiveOpen As Boolean = False, Optional ByVal dbType As DBTypeEnum = DBTypeEnum.JET) As Boolean Implements ISAFServer.SAFInit
         Dim lCheckSum As Integer
 
         ' An empty login marker becomes "1". With "1" the duplicate-user query excludes no marker,
@@ -259,7 +259,7 @@ L15:
     End Function
 
 
-    Private Function SAFClose() As Boolean Implements ISAFServer.SAFClose
+    Private Function ISAFServer_SAFClose() As Boolean Implements ISAFServer.SAFClose
         ' Close always continues and returns True, even when the update or close fails.
         On Error Resume Next
         ' After a duplicate-user rejection this session never wrote MODE1, so the marker is left
@@ -276,7 +276,7 @@ L15:
     End Function
 
 
-    Private Function Translate(ByVal text As String, ByVal fromLang As SAFLanguageEnum, ByVal toLang As SAFLanguageEnum) As String Implements ISAFServer.Translate
+    Private Function ISAFServer_Translate(ByVal text As String, ByVal fromLang As SAFLanguageEnum, ByVal toLang As SAFLanguageEnum) As String Implements ISAFServer.Translate
         Dim lParams As ISAFParams = ISAFServer_newISAFParams()
         ParamsValue(lParams, "From") = fromLang
         ParamsValue(lParams, "To") = toLang
@@ -289,7 +289,7 @@ L15:
     ''' Errors return their description text instead of raising. Create commands return "OK" and
     ''' unknown names return 0, so callers must tell these results apart.
     ''' </summary>
-    Private Function Execute(ByVal name As String, ByRef params As ISAFParams) As Object Implements ISAFServer.Execute
+    Private Function ISAFServer_Execute(ByVal name As String, ByRef params As ISAFParams) As Object Implements ISAFServer.Execute
         On Error GoTo errLbl
 
         ' A callback in the parameters is stored whatever command is named.

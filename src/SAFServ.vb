@@ -328,18 +328,6 @@ ErrHandler:
     End Sub
 
     Private Function ISAFServer_newISAFParams() As ISAFParams Implements ISAFServer.newISAFParams
-        Return New SAFParams.SAFParams()
+        Return New ISAFParamsImpl()
     End Function
-
-    Private ReadOnly Property ISAFServer_TableInfos() As ISAFParams Implements ISAFServer.TableInfos
-        Get
-            Return mSAFTables
-        End Get
-    End Property
-
-    Private ReadOnly Property ISAFServer_SAFConnect() As ISAFConnect Implements ISAFServer.SAFConnect
-        Get
-            Return mSAFConnect
-        End Get
-    End Property
 End Class

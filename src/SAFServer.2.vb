@@ -7,7 +7,7 @@ Partial Public Class SAFServ
 
     '===================== ISAFServer =====================
 
-    Private Function NewObject(ByRef obj As String) As ISAFObject Implements ISAFServer.NewObject
+    Private Function ISAFServer_NewObject(ByRef obj As String) As ISAFObject Implements ISAFServer.NewObject
         ' Builds the business object whose class name is passed in obj. It attaches the server's
         ' current connection and then runs the access check. While this handler is active, an
         ' error from a constructor, from the SAFConnect assignment or from CheckAccess jumps to

@@ -8,7 +8,7 @@ Imports Microsoft.Win32
 Imports Mellaria.Crypto.SAFCrypto
 
 Partial Public Class SAFServ
-  Inherits ISAFServer
+  Implements ISAFServer
 
   ''' <summary>
   ''' Registers each warehouse table, with its flags and callable functions, in mSAFTables. Keys

@@ -263,12 +263,6 @@ Partial Public Class SAFServ
         End Get
     End Property
 
-    Public ReadOnly Property StructureModificationDate() As Date Implements ISAFServer.StructureModificationDate
-        Get
-            StructureModificationDate = mSAFTables.ModificationDate
-        End Get
-    End Property
-
     Public ReadOnly Property TableInfos() As ISAFParams Implements ISAFServer.TableInfos
         Get
             Return mSAFTables
