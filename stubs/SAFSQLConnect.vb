@@ -107,7 +107,7 @@ Namespace Mellaria.SAF.SAFSQLServer
         Public Function Execute(ByVal name As String, Optional ByVal params As ISAFParams = Nothing) As Object Implements ISAFConnect.Execute
             Select Case name
                 Case "AppName"
-                    mAppName = CStr(ParamValue(params, "AppName"))
+                    If params IsNot Nothing Then mAppName = CStr(ParamValue(params, "AppName"))
                     Return mAppName
                 Case "Translate"
                     Dim text As String = CStr(ParamValue(params, "Text"))

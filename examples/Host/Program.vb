@@ -23,5 +23,27 @@ Module Program
         Dim params As ISAFParams = host.newISAFParams()
         ParamsValue(params, "Order", "Rows", "Qty") = 5
         Console.WriteLine("Order/Rows/Qty: " & CStr(ParamsValue(params, "Order", "Rows", "Qty")))
+
+        ' The host names itself with its initialization code before it opens a session.
+        host.Attributes(CType(4, SAFServerAttributeEnum)) = True
+        Dim file As String = IO.Path.GetFullPath(If(args.Length > 0, args(0), "demo.db"))
+
+        ' Create a database
+        If Not IO.File.Exists(file) Then
+            Dim create As ISAFParams = host.newISAFParams()
+            ParamsValue(create, "DataPath") = IO.Path.GetDirectoryName(file) & IO.Path.DirectorySeparatorChar
+            ParamsValue(create, "DataName") = IO.Path.GetFileName(file)
+            ParamsValue(create, "DataType") = DBTypeEnum.MSSQL_OLE_DB_2019
+            ParamsValue(create, "User") = "admin"
+            ParamsValue(create, "UserInfo") = "admin"
+            Console.WriteLine("CreateDatabase: " & CStr(host.Execute("CreateDatabase", create)))
+        End If
+
+        ' Open a session
+        Console.WriteLine("SAFInit: " & host.SAFInit(file, "admin", "admin", False, DBTypeEnum.MSSQL_OLE_DB_2019))
+        Console.WriteLine("Key status: " & CType(host.Attributes(SAFServerAttributeEnum.safsaKeyStatus), Integer))
+
+        ' Close the session
+        Console.WriteLine("SAFClose: " & host.SAFClose())
     End Sub
 End Module
