@@ -43,6 +43,19 @@ Module Program
         Console.WriteLine("SAFInit: " & host.SAFInit(file, "admin", "admin", False, DBTypeEnum.MSSQL_OLE_DB_2019))
         Console.WriteLine("Key status: " & CType(host.Attributes(SAFServerAttributeEnum.safsaKeyStatus), Integer))
 
+        ' Business objects and record sets
+        Dim document As ISAFObject = host.NewObject("GDocument")
+        document.Init()
+        document.AddNew()
+        document.Field("SAFIndex") = "DOC-" & document.Count
+        document.Field("DocDate") = Today
+        document.Update()
+        Dim documents As ISAFObject = host.InitObject("GDocument", "ID DESC")
+        Console.WriteLine("Newest document: " & CStr(documents.Field("SAFIndex")) & " of " & documents.Count)
+
+        ' Statistics
+        Console.WriteLine("Documents counted: " & CStr(host.Attributes(SAFServerAttributeEnum.safsaDocsCount)))
+
         ' Close the session
         Console.WriteLine("SAFClose: " & host.SAFClose())
     End Sub
