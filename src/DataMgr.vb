@@ -335,7 +335,7 @@ Public Class DataMgr
 					If dRow.ContainsKey("CODE") Then
 						lastCode = dRow("CODE")
 						Dim w As ISAFObject
-						If dRow.ContainsKey("DXCode") Then
+						If dRow.ContainsKey("DXCODE") Then
 							w = safServer.InitObject("SELECT TOP 1 ID FROM " & .SAFType & " WHERE (CODE = '" & SqlText(dRow("CODE")) & "' OR DXCODE = '" & SqlText(dRow("DXCODE")) & "') AND SAFIndex <> '" & SqlText(dRow("SAFINDEX")) & "'", "", "", "", SAFRecordSetType.SAF_RstInquiry)
 						Else
 							w = safServer.InitObject("SELECT TOP 1 ID FROM " & .SAFType & " WHERE CODE = '" & SqlText(dRow("CODE")) & "' AND SAFIndex <> '" & SqlText(dRow("SAFINDEX")) & "'", "", "", "", SAFRecordSetType.SAF_RstInquiry)
@@ -585,7 +585,7 @@ Public Class DataMgr
 		Try
 
 			If Not System.IO.File.Exists(importFile) Then Return "Cancel"
-			Dim fileName As String = Mid(importFile, InStrRev(importFile, "\") + 1)
+			Dim fileName As String = Mid(importFile, InStrRev(importFile, IO.Path.DirectorySeparatorChar) + 1)
 			Dim tempDir As String = SAFServFunctions.GetSAFTempPath & Left(fileName, InStr(fileName, ".") - 1) & "\"
 			If IO.Directory.Exists(tempDir) Then IO.Directory.Delete(tempDir, True)
 			IO.Directory.CreateDirectory(tempDir)
@@ -624,7 +624,7 @@ Public Class DataMgr
 			countFiles = 0
 			For Each sFile As String In IO.Directory.GetFiles(tempDir, "*.SAFData")
 				countFiles += 1
-				Dim tableName As String = sFile.Substring(sFile.LastIndexOf("\", StringComparison.Ordinal) + 1)
+				Dim tableName As String = sFile.Substring(sFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 				tableName = tableName.Substring(0, tableName.LastIndexOf(".", StringComparison.Ordinal))
 				args = New NotifyEventArgs
 				args.MessageType = NotifyEventArgs.MessageTypeEnum.ImportData
@@ -654,7 +654,7 @@ Public Class DataMgr
 			Console.WriteLine("Importing Links")
 			For Each sFile As String In IO.Directory.GetFiles(tempDir, "*.SAFData")
 				countFiles += 1
-				Dim tableName As String = sFile.Substring(sFile.LastIndexOf("\", StringComparison.Ordinal) + 1)
+				Dim tableName As String = sFile.Substring(sFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 				tableName = tableName.Substring(0, tableName.LastIndexOf(".", StringComparison.Ordinal))
 				args = New NotifyEventArgs
 				args.MessageType = NotifyEventArgs.MessageTypeEnum.ImportLinks
@@ -694,7 +694,7 @@ Public Class DataMgr
 			Dim l As New SortedDictionary(Of Integer, String)
 			For Each sqlFile As String In IO.Directory.GetFiles(tempDir, "*.sql")
 
-				Dim sqlName = sqlFile.Substring(sqlFile.LastIndexOf("\", StringComparison.Ordinal) + 1)
+				Dim sqlName = sqlFile.Substring(sqlFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
 				If args.Cancel Then
 					Return "Cancel"
@@ -776,8 +776,8 @@ Public Class DataMgr
 		Try
 
 			If My.Computer.FileSystem.FileExists(toFile) Then My.Computer.FileSystem.DeleteFile(toFile)
-			Dim fingerPrint As String = Mid(fromFolder, InStrRev(fromFolder, "\") + 1)
-			fromFolder = Left(fromFolder, InStrRev(fromFolder, "\"))
+			Dim fingerPrint As String = Mid(fromFolder, InStrRev(fromFolder, IO.Path.DirectorySeparatorChar) + 1)
+			fromFolder = Left(fromFolder, InStrRev(fromFolder, IO.Path.DirectorySeparatorChar))
 			Dim files As String() = IO.Directory.GetFiles(fromFolder, If(fingerPrint = "", "*.*", fingerPrint))
 
 			Dim zip As New ZipFile()
@@ -839,7 +839,7 @@ Public Class DataMgr
 
 	Public Function readIniOption(importFile As String, category As String, name As String) As String
 		If Not System.IO.File.Exists(importFile) Then Return ""
-		Dim fileName As String = Mid(importFile, InStrRev(importFile, "\") + 1)
+		Dim fileName As String = Mid(importFile, InStrRev(importFile, IO.Path.DirectorySeparatorChar) + 1)
 		Dim tempDir As String = SAFServFunctions.GetSAFTempPath & Left(fileName, InStr(fileName, ".") - 1) & "\"
 		If IO.Directory.Exists(tempDir) Then IO.Directory.Delete(tempDir, True)
 		IO.Directory.CreateDirectory(tempDir)

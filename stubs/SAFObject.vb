@@ -153,8 +153,16 @@ Namespace Mellaria.SAF.SAFSystem
             End Get
         End Property
 
+        ''' <summary>The fields of the rows read, or before Init those of the table.</summary>
         Public ReadOnly Property Fields As ISAFFields Implements ISAFObject.Fields
             Get
+                If mFields Is Nothing AndAlso SAFType <> "" Then
+                    Dim columns As New List(Of String)
+                    For Each r As DataRow In Db.Query("PRAGMA table_info(" & SAFType & ")").Rows
+                        columns.Add(CStr(r("name")))
+                    Next
+                    mFields = New SAFFields(Me, columns)
+                End If
                 Return mFields
             End Get
         End Property
@@ -216,8 +224,17 @@ Namespace Mellaria.SAF.SAFSystem
             Return False
         End Function
 
+        ''' <summary>Adds a row holding the table's default values.</summary>
         Public Sub AddNew() Implements ISAFObject.AddNew
-            mRows.Add(New Object(mColumns.Count - 1) {})
+            Dim row(mColumns.Count - 1) As Object
+            If SAFType <> "" Then
+                For Each r As DataRow In Db.Query("PRAGMA table_info(" & SAFType & ")").Rows
+                    Dim i As Integer = ColumnIndex(CStr(r("name")))
+                    Dim d As String = If(IsDBNull(r("dflt_value")), "", CStr(r("dflt_value")))
+                    If i >= 0 AndAlso d <> "" Then row(i) = If(d.StartsWith("'"), CObj(d.Trim("'"c)), CObj(CLng(d)))
+                Next
+            End If
+            mRows.Add(row)
             mPos = mRows.Count - 1
             mNew = True
             mChanged.Clear()
