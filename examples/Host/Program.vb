@@ -56,6 +56,9 @@ Module Program
         ' Statistics
         Console.WriteLine("Documents counted: " & CStr(host.Attributes(SAFServerAttributeEnum.safsaDocsCount)))
 
+        ' Export a table
+        Console.WriteLine(New DataMgr().EncodeData(host.InitObject("GDocument"), DataMgr.SetupDefault))
+
         ' Close the session
         Console.WriteLine("SAFClose: " & host.SAFClose())
     End Sub

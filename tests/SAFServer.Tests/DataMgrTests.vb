@@ -65,4 +65,68 @@ Public Class DataMgrTests
         Assert.Equal(0L, shortcut.Field("SYS_FLAGS"))
     End Sub
 
+    <Fact>
+    Public Sub ActionFlagsDecideWhatTheImportWrites()
+        Dim origin As SAFServ = Open()
+        Run(origin, "INSERT INTO SAFForms (SAFIndex, Code, DXCode) VALUES ('SAF1', 'F2', 'DX1'), ('SAF2', 'G', 'G')")
+        Dim target As SAFServ = Open()
+        Run(target, "INSERT INTO SAFForms (SAFIndex, Code, DXCode) VALUES ('SAF1', 'F1', ''), ('SAF9', 'OLD', ''), ('USER1', 'U', '')")
+
+        ' Without OverwriteExistingRecords only the empty update fields are filled.
+        Assert.True(DataMgr.ImportData(target, Export(origin, "SAFForms", DataMgr.UpdateAddNew, "DXCode")))
+        Assert.Equal("F1", Value(target, "SELECT Code AS V FROM SAFForms WHERE SAFIndex = 'SAF1'"))
+        Assert.Equal("DX1", Value(target, "SELECT DXCode AS V FROM SAFForms WHERE SAFIndex = 'SAF1'"))
+        Assert.Equal(4096L, Value(target, "SELECT SYS_FLAGS AS V FROM SAFForms WHERE SAFIndex = 'SAF2'"))
+
+        ' DeleteOldRecords removes the SAF records the data no longer holds; MarkReadOnly adds 3.
+        Run(origin, "DELETE FROM SAFForms WHERE SAFIndex = 'SAF2'")
+        Dim all As DataMgr.ActionEnum = DataMgr.SetupDefault Or DataMgr.ActionEnum.DeleteOldRecords Or DataMgr.ActionEnum.MarkReadOnly
+        Assert.True(DataMgr.ImportData(target, Export(origin, "SAFForms", all)))
+        Assert.Equal("SAF1,USER1", Value(target, "SELECT group_concat(SAFIndex) AS V FROM (SELECT SAFIndex FROM SAFForms ORDER BY SAFIndex)"))
+        Assert.Equal("F2", Value(target, "SELECT Code AS V FROM SAFForms WHERE SAFIndex = 'SAF1'"))
+        Assert.Equal(3L, Value(target, "SELECT SYS_FLAGS AS V FROM SAFForms WHERE SAFIndex = 'SAF1'"))
+    End Sub
+
+    <Fact>
+    Public Sub AFormWhoseCodeIsTakenMovesTheOldOneAside()
+        Dim origin As SAFServ = Open()
+        Run(origin, "INSERT INTO SAFForms (SAFIndex, Code, DXCode) VALUES ('SAF1', 'F1', 'DX1')")
+        Dim target As SAFServ = Open()
+        Run(target, "INSERT INTO SAFForms (SAFIndex, Code, DXCode) VALUES ('MINE', 'F1', 'DX1')")
+        Assert.True(DataMgr.ImportData(target, Export(origin, "SAFForms")))
+        Assert.Equal("F1_1 DX1_1", Value(target, "SELECT Code || ' ' || DXCode AS V FROM SAFForms WHERE SAFIndex = 'MINE'"))
+        Assert.Equal("F1", Value(target, "SELECT Code AS V FROM SAFForms WHERE SAFIndex = 'SAF1'"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportDataReportsNoRowsAsDoneAndAFailureAsFalse()
+        Dim server As SAFServ = Open()
+        Assert.True(DataMgr.ImportData(server, Export(server, "SAFForms")))
+        Dim json As String = Export(Source(), "SAFForms").Replace("""SAFForms""", """NoSuchTable""")
+        Assert.False(DataMgr.ImportData(server, json))
+        Assert.Contains("NoSuchTable", DataMgr.LastError)
+    End Sub
+
+    <Fact>
+    Public Sub OptionValuesAndQueryArgumentsTravelAsCodes()
+        Dim origin As SAFServ = Open()
+        Run(origin, "INSERT INTO GRCurrency (SAFIndex) VALUES ('EUR')",
+            "INSERT INTO BRAccount (SAFIndex) VALUES ('A100'), ('A200')",
+            "INSERT INTO SAFOption (SAFIndex, Category, Name, OptValue) VALUES ('SAFO1', 'GRCurrency', 'Default', '1')",
+            "INSERT INTO BQListRow (SAFIndex, Field, Condition, Argument) VALUES ('SAFQ1', 'IDBRAccount', 'IN', '1,2')")
+        Dim target As SAFServ = Open()
+        Run(target, "INSERT INTO GRCurrency (SAFIndex) VALUES ('USD'), ('EUR')",
+            "INSERT INTO BRAccount (SAFIndex) VALUES ('A200'), ('A100')")
+        For Each table As String In {"SAFOption", "BQListRow"}
+            Dim json As String = Export(origin, table)
+            Assert.True(DataMgr.ImportData(target, json))
+            Assert.True(DataMgr.ImportLinks(target, json, True))
+        Next
+        Assert.Equal("2", Value(target, "SELECT OptValue AS V FROM SAFOption WHERE SAFIndex = 'SAFO1'"))
+        Assert.Equal("2,1", Value(target, "SELECT Argument AS V FROM BQListRow WHERE SAFIndex = 'SAFQ1'"))
+        ' Outside a new base, a SAF list row whose list is missing goes.
+        Assert.True(DataMgr.ImportLinks(target, Export(origin, "BQListRow"), False))
+        Assert.Equal(0, target.InitObject("BQListRow").Count)
+    End Sub
+
 End Class
