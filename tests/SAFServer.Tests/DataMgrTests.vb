@@ -2,12 +2,6 @@ Imports Newtonsoft.Json.Linq
 
 Public Class DataMgrTests
 
-    Private Shared Sub Run(ByVal server As SAFServ, ByVal ParamArray sql() As String)
-        For Each s As String In sql
-            server.SAFConnect.ExecuteSQL(s)
-        Next
-    End Sub
-
     Private Shared Function Value(ByVal server As SAFServ, ByVal sql As String) As Object
         Return server.InitObject(sql).Field("V")
     End Function

@@ -1,11 +1,5 @@
 Public Class StatisticsTests
 
-    Private Shared Sub Run(ByVal server As SAFServ, ByVal ParamArray sql() As String)
-        For Each s As String In sql
-            server.SAFConnect.ExecuteSQL(s)
-        Next
-    End Sub
-
     ''' <summary>Three accounting years: the window starts the day after 2022-01-01.</summary>
     Private Shared Function WithThreeYears() As SAFServ
         Dim server As SAFServ = Open()

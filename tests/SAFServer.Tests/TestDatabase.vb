@@ -51,6 +51,13 @@ Friend Module TestDatabase
         Return value
     End Function
 
+    ''' <summary>Runs SQL on the server's session.</summary>
+    Public Sub Run(ByVal server As SAFServ, ByVal ParamArray sql() As String)
+        For Each s As String In sql
+            server.SAFConnect.ExecuteSQL(s)
+        Next
+    End Sub
+
     Public Class RecordingCallback
         Implements ISAFCallback
         Public ReadOnly Calls As New List(Of String)
