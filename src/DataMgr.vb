@@ -345,9 +345,9 @@ Public Class DataMgr
 							If .SAFType = "GRReport" OrElse .SAFType = "SAFForms" Then
 								Dim id As Integer = w.Field("ID")
 								For i As Integer = 1 To 999
-									w = safServer.InitObject("SELECT TOP 1 ID FROM SAFForms WHERE (CODE = '" & SqlText(dRow("CODE") & "_" & i) & "' OR DXCODE = '" & SqlText(dRow("DXCODE") & "_" & i) & "') ", "", "", "", SAFRecordSetType.SAF_RstInquiry)
+									w = safServer.InitObject("SELECT TOP 1 ID FROM " & .SAFType & " WHERE (CODE = '" & SqlText(dRow("CODE") & "_" & i) & "' OR DXCODE = '" & SqlText(dRow("DXCODE") & "_" & i) & "') ", "", "", "", SAFRecordSetType.SAF_RstInquiry)
 									If w.EOF Then
-										safServer.SAFConnect.ExecuteSQL("UPDATE SAFForms SET CODE = '" & SqlText(dRow("CODE")) & "_" & i & "', DXCODE = '" & SqlText(dRow("DXCODE")) & "_" & i & "' WHERE ID = " & id, SQLExecuteEnum.SAF_SeAdjmImport)
+										safServer.SAFConnect.ExecuteSQL("UPDATE " & .SAFType & " SET CODE = '" & SqlText(dRow("CODE")) & "_" & i & "', DXCODE = '" & SqlText(dRow("DXCODE")) & "_" & i & "' WHERE ID = " & id, SQLExecuteEnum.SAF_SeAdjmImport)
 										Exit For
 
 									End If

@@ -386,7 +386,7 @@ Namespace Mellaria.SAF.SAFSystem
             {"SAFOptionList", {"Category" & Txt, "Name" & Txt, "OptValue" & Txt, "IDSAFUser" & Lnk}},
             {"SAFLanguage", {"Text" & Txt, "FromLang" & Int, "ToLang" & Int, "Translation" & Txt}},
             {"SAFForms", {"Code" & Txt, "DXCode" & Txt}},
-            {"GRReport", {"Code" & Txt, "SAFType" & Txt}},
+            {"GRReport", {"Code" & Txt, "DXCode" & Txt, "SAFType" & Txt}},
             {"BRAccInf", {"SQL_insert" & Txt, "SQL_update" & Txt}},
             {"WRHoliday", {"BeginDate" & Dat}},
             {"FRDescription", {"Include" & Int, "IDBQStatement" & Lnk}},

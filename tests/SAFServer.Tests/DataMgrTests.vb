@@ -82,14 +82,16 @@ Public Class DataMgrTests
     End Sub
 
     <Fact>
-    Public Sub AFormWhoseCodeIsTakenMovesTheOldOneAside()
-        Dim origin As SAFServ = Open()
-        Run(origin, "INSERT INTO SAFForms (SAFIndex, Code, DXCode) VALUES ('SAF1', 'F1', 'DX1')")
-        Dim target As SAFServ = Open()
-        Run(target, "INSERT INTO SAFForms (SAFIndex, Code, DXCode) VALUES ('MINE', 'F1', 'DX1')")
-        Assert.True(DataMgr.ImportData(target, Export(origin, "SAFForms")))
-        Assert.Equal("F1_1 DX1_1", Value(target, "SELECT Code || ' ' || DXCode AS V FROM SAFForms WHERE SAFIndex = 'MINE'"))
-        Assert.Equal("F1", Value(target, "SELECT Code AS V FROM SAFForms WHERE SAFIndex = 'SAF1'"))
+    Public Sub AFormOrReportWhoseCodeIsTakenMovesTheOldOneAside()
+        For Each table As String In {"SAFForms", "GRReport"}
+            Dim origin As SAFServ = Open()
+            Run(origin, "INSERT INTO " & table & " (SAFIndex, Code, DXCode) VALUES ('SAF1', 'F1', 'DX1')")
+            Dim target As SAFServ = Open()
+            Run(target, "INSERT INTO " & table & " (SAFIndex, Code, DXCode) VALUES ('MINE', 'F1', 'DX1')")
+            Assert.True(DataMgr.ImportData(target, Export(origin, table)))
+            Assert.Equal("F1_1 DX1_1", Value(target, "SELECT Code || ' ' || DXCode AS V FROM " & table & " WHERE SAFIndex = 'MINE'"))
+            Assert.Equal("F1", Value(target, "SELECT Code AS V FROM " & table & " WHERE SAFIndex = 'SAF1'"))
+        Next
     End Sub
 
     <Fact>
