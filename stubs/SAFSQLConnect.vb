@@ -111,7 +111,7 @@ Namespace Mellaria.SAF.SAFSQLServer
                     Return mAppName
                 Case "Translate"
                     Dim text As String = CStr(ParamValue(params, "Text"))
-                    If mConn Is Nothing OrElse Not TableExists("SAFLanguage") Then Return text
+                    If Not TableExists("SAFLanguage") Then Return text
                     Dim t As DataTable = Query("SELECT Translation FROM SAFLanguage WHERE Text = @p0 AND FromLang = @p1 AND ToLang = @p2", text, CInt(ParamValue(params, "From")), CInt(ParamValue(params, "To")))
                     Return If(t.Rows.Count = 0, text, CStr(t.Rows(0)(0)))
                 Case "IsMSDE", "IsEvaluation"

@@ -136,8 +136,6 @@ Namespace Mellaria.SAF.SAFTypeLibNET
 
     Public Enum SAFDataType
         SAF_DTText = 0
-        SAF_DTInteger = 1
-        SAF_DTDouble = 2
         SAF_DTBinary = 3
         SAF_DTfulLink = 4
     End Enum
