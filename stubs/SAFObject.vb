@@ -50,6 +50,11 @@ Namespace Mellaria.SAF.SAFSystem
             End Get
         End Property
 
+        ''' <summary>The columns of the bound table: name, type and default value.</summary>
+        Friend Function TableInfo() As DataTable
+            Return Db.Query("PRAGMA table_info(" & SAFType & ")")
+        End Function
+
         Public Function Execute(ByVal name As String, Optional ByVal params As ISAFParams = Nothing) As Object Implements ISAFObject.Execute
             Select Case name
                 Case "PrepareFields"
@@ -66,7 +71,7 @@ Namespace Mellaria.SAF.SAFSystem
         ''' </summary>
         Private Sub UpdateTableStruc(ByVal action As String)
             Dim existing As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
-            For Each r As DataRow In Db.Query("PRAGMA table_info(" & SAFType & ")").Rows
+            For Each r As DataRow In TableInfo().Rows
                 existing.Add(CStr(r("name")))
             Next
             Select Case action
@@ -158,7 +163,7 @@ Namespace Mellaria.SAF.SAFSystem
             Get
                 If mFields Is Nothing AndAlso SAFType <> "" Then
                     Dim columns As New List(Of String)
-                    For Each r As DataRow In Db.Query("PRAGMA table_info(" & SAFType & ")").Rows
+                    For Each r As DataRow In TableInfo().Rows
                         columns.Add(CStr(r("name")))
                     Next
                     mFields = New SAFFields(Me, columns)
@@ -228,7 +233,7 @@ Namespace Mellaria.SAF.SAFSystem
         Public Sub AddNew() Implements ISAFObject.AddNew
             Dim row(mColumns.Count - 1) As Object
             If SAFType <> "" Then
-                For Each r As DataRow In Db.Query("PRAGMA table_info(" & SAFType & ")").Rows
+                For Each r As DataRow In TableInfo().Rows
                     Dim i As Integer = ColumnIndex(CStr(r("name")))
                     Dim d As String = If(IsDBNull(r("dflt_value")), "", CStr(r("dflt_value")))
                     If i >= 0 AndAlso d <> "" Then row(i) = If(d.StartsWith("'"), CObj(d.Trim("'"c)), CObj(CLng(d)))
@@ -334,7 +339,7 @@ Namespace Mellaria.SAF.SAFSystem
             If owner.SAFConnect IsNot Nothing AndAlso owner.SAFConnect.Parent IsNot Nothing Then catalogue = owner.SAFConnect.Parent.TableInfos
             Dim binary As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
             If owner.SAFType <> "" Then
-                For Each r As DataRow In CType(owner.SAFConnect, ISQLiteDatabase).Query("PRAGMA table_info(" & owner.SAFType & ")").Rows
+                For Each r As DataRow In owner.TableInfo().Rows
                     If CStr(r("type")).ToUpperInvariant() = "BLOB" Then binary.Add(CStr(r("name")))
                 Next
             End If
