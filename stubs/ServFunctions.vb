@@ -42,10 +42,10 @@ Namespace Mellaria.SAF.ServFunctions
             Return p
         End Function
 
-        ''' <summary>A date as an SQL literal, with its time when asked and not cut to the day.</summary>
+        ''' <summary>A date as an SQL literal in the form dates are stored, with its time when asked and not cut to the day.</summary>
         Public Function SQLDate(ByVal value As Date, Optional ByVal withTime As Boolean = False, Optional ByVal dayOnly As Boolean = False) As String
             If withTime AndAlso Not dayOnly Then Return "'" & value.ToString("yyyy-MM-dd HH:mm:ss") & "'"
-            Return "'" & value.ToString("yyyy-MM-dd") & "'"
+            Return "'" & value.ToString("yyyy-MM-dd") & " 00:00:00'"
         End Function
 
         ''' <summary>A folder for unpacking, ending in a separator.</summary>

@@ -95,6 +95,16 @@ Public Class DataMgrTests
     End Sub
 
     <Fact>
+    Public Sub AHolidayAlreadyOnThatDayIsNotImportedAgain()
+        Dim origin As SAFServ = Open()
+        Run(origin, "INSERT INTO WRHoliday (SAFIndex, BeginDate) VALUES ('SAFH1', '2024-12-24 00:00:00')")
+        Dim target As SAFServ = Open()
+        Run(target, "INSERT INTO WRHoliday (SAFIndex, BeginDate) VALUES ('MINE', '2024-12-24 00:00:00')")
+        Assert.True(DataMgr.ImportData(target, Export(origin, "WRHoliday")))
+        Assert.Equal(1, target.InitObject("WRHoliday").Count)
+    End Sub
+
+    <Fact>
     Public Sub ImportDataReportsNoRowsAsDoneAndAFailureAsFalse()
         Dim server As SAFServ = Open()
         Assert.True(DataMgr.ImportData(server, Export(server, "SAFForms")))
