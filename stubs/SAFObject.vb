@@ -117,6 +117,10 @@ Namespace Mellaria.SAF.SAFSystem
         End Function
 
         Public Sub Init() Implements ISAFObject.Init
+            If (CInt(Attributes(ISAFObjectAttributeEnum.conObjAttrSAFRecordSet)) And SAFRecordSetType.conOpenNoInit) = SAFRecordSetType.conOpenNoInit Then
+                mRows = New List(Of Object())
+                Return
+            End If
             Dim t As DataTable = Db.Query(SelectSQL())
             mColumns = New List(Of String)
             For Each c As DataColumn In t.Columns

@@ -32,6 +32,15 @@ Public Class RecordTests
     End Sub
 
     <Fact>
+    Public Sub NoInitGivesAnObjectWithTheNameAsQueryAndNoRows()
+        Dim server As SAFServ = Open()
+        AddArticle(server, "A")
+        Dim record As ISAFObject = server.InitObject("GDocument", "", "", "", SAFRecordSetType.conOpenNoInit)
+        Assert.Equal("GDocument", record.Query)
+        Assert.Equal(0, record.Count)
+    End Sub
+
+    <Fact>
     Public Sub AFieldListLimitsTheFieldsAndKeepsBracedExpressionsWhole()
         Dim server As SAFServ = Open()
         AddArticle(server, "A")
