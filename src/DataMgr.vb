@@ -696,10 +696,6 @@ Public Class DataMgr
 
 				Dim sqlName = sqlFile.Substring(sqlFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-				If args.Cancel Then
-					Return "Cancel"
-				End If
-
 				Dim pos2 As Integer = GetProfileString(sqlName.Substring(0, sqlName.LastIndexOf(".", StringComparison.Ordinal)), "Position", "-1")
 				If pos2 = -1 Then
 					l.Add(autoId, sqlFile)
@@ -714,6 +710,9 @@ Public Class DataMgr
 				args = New NotifyEventArgs
 				args.MessageType = NotifyEventArgs.MessageTypeEnum.ImportSQL
 				RaiseEvent Notify(Me, args)
+				If args.Cancel Then
+					Return "Cancel"
+				End If
 
 
 				IO.File.SetAttributes(sqlFile, IO.FileAttributes.Normal)

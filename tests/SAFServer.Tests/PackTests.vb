@@ -105,4 +105,14 @@ Public Class PackTests
         Assert.Equal(0, target.InitObject("SAFForms").Count)
     End Sub
 
+    <Fact>
+    Public Sub CancellingAtAScriptRunsNoScript()
+        Dim zip As String = MakePack("2024-03-01 10:00:00")
+        Dim target As SAFServ = Open()
+        Dim mgr As New DataMgr()
+        AddHandler mgr.Notify, Sub(sender, e) e.Cancel = (e.MessageType = NotifyEventArgs.MessageTypeEnum.ImportSQL)
+        Assert.Equal("Cancel", mgr.ImportPackData(target, zip))
+        Assert.Equal(0, target.InitObject("SAFLanguage").Count)
+    End Sub
+
 End Class
