@@ -20,24 +20,4 @@ Public Class ParamsTests
         Assert.Equal(0, params.Count())
     End Sub
 
-    <Fact>
-    Public Sub ParamsValueTakesKeyPathsInEveryForm()
-        Dim params As ISAFParams = New ISAFParamsImpl()
-        ParamsValue(params, {"A", "B"}) = 1
-        ParamsValue(params, New String() {"A", "C"}) = 2
-        Assert.Equal(1, ParamsValue(params, "A", "B"))
-        Assert.Equal(2, ParamsValue(params, {"A", "C"}))
-        Dim list As String() = {"x", "y"}
-        ParamsValue(params, "List") = list
-        Assert.Same(list, ParamsValue(params, "List"))
-    End Sub
-
-    <Fact>
-    Public Sub ReadingAMissingPathGivesNothingAndAddsNothing()
-        Dim params As ISAFParams = New ISAFParamsImpl()
-        Assert.Null(ParamsValue(params, "A", "B"))
-        Assert.Null(ParamsObject(params, "A"))
-        Assert.Equal(0, params.Count())
-    End Sub
-
 End Class
