@@ -82,9 +82,10 @@ queryOK:
 						ParamsValue(params, "FieldList") = fl
 						.Execute("PrepareFields", params)
 					End If
+					' On Error Resume Next is active, so Err is cleared of earlier errors and failures
+					' are read from it right after Init.
+					Err.Clear()
 					.Init()
-					' On Error Resume Next is active, so failures are read from Err right after
-					' Init.
 					nr = Err.Number
 					descr = Err.Description
 					If nr <> 0 Then GoTo initFailed
@@ -116,6 +117,8 @@ initFailed:
 		Dim tUser As String
 		Dim tInfo As String
 		Dim cC As String
+		Dim nr As Integer
+		Dim descr As String
 		If Not mCallBack Is Nothing Then
 			mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStartProgress, "Andmebaasi tekitamine...", 2)
 			mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStepProgress, "")
@@ -140,6 +143,8 @@ initFailed:
 			Case Else
 				Exit Sub
 		End Select
+		' From here on a failed step closes the new connection and puts the kept one back.
+		On Error GoTo err_
 		mSAFConnect.Parent = Me
 		If mAppName <> "" Then
 			Dim params As SAFParamsTypeLib.ISAFParams
@@ -154,7 +159,7 @@ initFailed:
 		' A failed SAFInit is ignored here, and the build steps below still run.
 		On Error Resume Next
 		mSAFConnect.SAFInit(cC, tUser, tInfo, True, dataType)
-		On Error GoTo 0
+		On Error GoTo err_
 		' User tables are built first, then system tables, then indexes, views and stored
 		' procedures.
 		CreateSAFDatabase()
@@ -166,6 +171,13 @@ initFailed:
 		mSAFConnect.ExecuteSQL("UPDATE SAFUser SET SAFIndex = 'Admin'")
 		mSAFConnect.SAFClose()
 		mSAFConnect = oC
+		Exit Sub
+err_:
+		nr = Err.Number
+		descr = Err.Description
+		mSAFConnect.SAFClose()
+		mSAFConnect = oC
+		Err.Raise(nr, , descr)
 	End Sub
 
 	Private Sub CreateSAFQueries(Optional ByVal pParams As SAFParamsTypeLib.ISAFParams = Nothing)
@@ -193,7 +205,7 @@ initFailed:
 				' 31 steps.
 				mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStartProgress, "Seoste uuendamine...", mSAFTables.Count * 3 + 1)
 			Else
-				mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStartProgress, "Seoste uuendamine...", mSAFTables.Count + (UBound(tList) + 1) * 2 + 1)
+				mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStartProgress, "Seoste uuendamine...", (UBound(tList) + 1) + mSAFTables.Count * 2 + 1)
 			End If
 			mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStepProgress, "")
 		End If

@@ -25,8 +25,8 @@ Partial Public Class SAFServ
 
     Private Sub FillTableInfos()
 
-        ' Any error jumps to err and ends the method silently, so areas after the failing call are
-        ' never loaded and mSAFTables keeps only the earlier ones.
+        ' Any error jumps to err and is raised again, so the caller is not left with a catalogue
+        ' that lacks the areas after the failing call.
         On Error GoTo err
 
 1:      mSAFTables = Me.ISAFServer_newISAFParams
@@ -49,10 +49,10 @@ Partial Public Class SAFServ
 17:     Call FillTableInfos_SAFStore()
 18:     Call FillTableInfos_SAFSystem()
 19:     Call FillTableInfos_SAFWages()
+        Exit Sub
 
-' Nothing is reported, retried or rolled back here.
 err:
-
+        Err.Raise(Err.Number, , Err.Description)
     End Sub
 
 End Class
