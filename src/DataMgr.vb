@@ -801,8 +801,8 @@ Public Class DataMgr
 	'------------------------------------------------------------------------------
 
 	Public Shared Function UnPackFiles(fromFile As String, toFolder As String, Optional fileName As String = "") As Boolean
+		Dim zip As ZipFile = Nothing
 		Try
-			Dim zip As ZipFile = Nothing
 			zip = New Ionic.Zip.ZipFile(fromFile)
 			Dim baseFull As String = System.IO.Path.GetFullPath(If(toFolder = "", ".", toFolder))
 			If Not baseFull.EndsWith(System.IO.Path.DirectorySeparatorChar.ToString(), StringComparison.Ordinal) Then
@@ -831,6 +831,8 @@ Public Class DataMgr
 		Catch e As Exception
 			Console.Write(e.Message)
 			Return False
+		Finally
+			If zip IsNot Nothing Then zip.Dispose()
 		End Try
 
 		Return True
