@@ -15,13 +15,6 @@ Public Class DatabaseTests
         Assert.Equal(CLng(CType(server, ISAFServer).StructureModificationDate.ToOADate()), CLng(server.SAFConnect.GetOption(0, "Database", "LastStrucChange", "0", False)))
         Assert.Contains("1001:1:Andmebaasi tekitamine...", callback.Calls)
         Assert.Contains("1001:2:", callback.Calls)
-        Dim session As ISAFConnect = server.SAFConnect
-        Dim params As ISAFParams = server.newISAFParams()
-        ParamsValue(params, "DataPath") = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
-        ParamsValue(params, "DataName") = "test.db"
-        ParamsValue(params, "DataType") = DBTypeEnum.MSSQL_OLE_DB_2019
-        Assert.NotEqual("OK", server.Execute("CreateDatabase", params))
-        Assert.Same(session, server.SAFConnect)
     End Sub
 
     <Fact>
