@@ -638,10 +638,10 @@ Public Class DataMgr
 				Dim moduleDate As Integer = 0
 				If moduleName <> "" Then moduleDate = GetProfileString("Module Dates", moduleName)
 				If importFormsDays > 0 Then
-					If moduleDate > CInt(Today.ToOADate) - importFormsDays Then moduleDate = CInt(safServer.SAFConnect.GetOption(0, "Module_Dates", moduleName, 0, False)) + 1
+					If moduleDate > CInt(Today.ToOADate) - importFormsDays Then moduleDate = CInt(safServer.SAFConnect.GetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", moduleName, 0, False)) + 1
 				End If
 
-				If moduleName = "" OrElse CInt(safServer.SAFConnect.GetOption(0, "Module_Dates", moduleName, 0, False)) < moduleDate Then
+				If moduleName = "" OrElse CInt(safServer.SAFConnect.GetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", moduleName, 0, False)) < moduleDate Then
 					Dim jsonString As String = My.Computer.FileSystem.ReadAllText(sFile)
 					If Not ImportData(safServer, jsonString) Then
 						Console.Write("Error importing " & sFile)
@@ -668,10 +668,10 @@ Public Class DataMgr
 				Dim moduleDate As Integer = 0
 				If moduleName <> "" Then moduleDate = GetProfileString("Module Dates", moduleName)
 				If importFormsDays > 0 Then
-					If moduleDate > CInt(Today.ToOADate) - importFormsDays Then moduleDate = CInt(safServer.SAFConnect.GetOption(0, "Module_Dates", moduleName, 0, False)) + 1
+					If moduleDate > CInt(Today.ToOADate) - importFormsDays Then moduleDate = CInt(safServer.SAFConnect.GetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", moduleName, 0, False)) + 1
 				End If
 
-				If moduleName = "" OrElse CInt(safServer.SAFConnect.GetOption(0, "Module_Dates", moduleName, 0, False)) < moduleDate Then
+				If moduleName = "" OrElse CInt(safServer.SAFConnect.GetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", moduleName, 0, False)) < moduleDate Then
 					Dim jsonString As String = My.Computer.FileSystem.ReadAllText(sFile)
 					If Not ImportLinks(safServer, jsonString, newBase) Then
 						Console.Write("Error importing " & sFile)
@@ -680,14 +680,14 @@ Public Class DataMgr
 					Console.WriteLine("Links " & sFile & " OK")
 				End If
 			Next
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "FRReport", GetProfileString("Module Dates", "FRReport", "0"), False)
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "GRReport", GetProfileString("Module Dates", "GRReport", "0"), False)
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "SAFForms", GetProfileString("Module Dates", "SAFForms", "0"), False)
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "BQStatement", GetProfileString("Module Dates", "BQStatement", "0"), False)
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "WQStatement", GetProfileString("Module Dates", "WQStatement", "0"), False)
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "SAFOption", GetProfileString("Module Dates", "SAFOption", "0"), False)
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "SAFTree", GetProfileString("Module Dates", "SAFTree", "0"), False)
-			safServer.SAFConnect.SetOption(0, "Module_Dates", "BRAccInf", GetProfileString("Module Dates", "BRAccInf", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "FRReport", GetProfileString("Module Dates", "FRReport", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "GRReport", GetProfileString("Module Dates", "GRReport", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "SAFForms", GetProfileString("Module Dates", "SAFForms", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "BQStatement", GetProfileString("Module Dates", "BQStatement", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "WQStatement", GetProfileString("Module Dates", "WQStatement", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "SAFOption", GetProfileString("Module Dates", "SAFOption", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "SAFTree", GetProfileString("Module Dates", "SAFTree", "0"), False)
+			safServer.SAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Module_Dates", "BRAccInf", GetProfileString("Module Dates", "BRAccInf", "0"), False)
 
 			Console.WriteLine("Importing StoredProc")
 			Dim autoId As Integer = 1000

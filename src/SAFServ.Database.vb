@@ -7,7 +7,7 @@ Imports Mellaria.SAF.SAFTypeLibNET
 Partial Public Class SAFServ
 	Implements Mellaria.SAF.SAFTypeLibNET.ISAFServer
 
-	Private Function ISAFServer_InitObject(ByVal pQuery As String, Optional ByVal pOrder As String = "", Optional ByVal pFilter As String = "", Optional ByVal pFields As String = "", Optional ByVal pType As Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType = CType(4, Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType)) As Mellaria.SAF.SAFTypeLibNET.ISAFObject Implements Mellaria.SAF.SAFTypeLibNET.ISAFServer.InitObject
+	Private Function ISAFServer_InitObject(ByVal pQuery As String, Optional ByVal pOrder As String = "", Optional ByVal pFilter As String = "", Optional ByVal pFields As String = "", Optional ByVal pType As Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType = Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType.conOpenCompat) As Mellaria.SAF.SAFTypeLibNET.ISAFObject Implements Mellaria.SAF.SAFTypeLibNET.ISAFServer.InitObject
 		Dim j As Integer
 		Dim idx As Integer
 		Dim qIdx As Integer
@@ -134,7 +134,7 @@ initFailed:
 				mSAFConnect = System.Activator.CreateInstanceFrom( _
 					"SAFSQLServerNETF.dll", "SAFSQLServerNETF.SAFSQLConnect").Unwrap
 				cC = dataPath & dataName
-			Case CType(2, SAFTypeLibNET.DBTypeEnum)
+			Case SAFTypeLibNET.DBTypeEnum.MSSQL_OLE_DB_2019
 				tUser = user
 				tInfo = userInfo
 				mSAFConnect = New SAFSQLServer.SAFSQLConnect
@@ -256,7 +256,7 @@ err_:
 		Next
 		' The fixed structure date is saved as whole OLE Automation days, and only after every
 		' pass has succeeded.
-		mSAFConnect.SetOption(0, "Database", "LastStrucChange", CLng(Me.StructureModificationDate.ToOADate))
+		mSAFConnect.SetOption(SAFOptionModeEnum.safSystemOption, "Database", "LastStrucChange", CLng(Me.StructureModificationDate.ToOADate))
 		mNoKeyCheck = False
 		Exit Sub
 err_:
@@ -339,7 +339,7 @@ err_:
 		Return ISAFServer_Execute(pName, pParams)
 	End Function
 
-	Public Function InitObject(ByVal pQuery As String, Optional ByVal pOrder As String = "", Optional ByVal pFilter As String = "", Optional ByVal pFields As String = "", Optional ByVal pType As Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType = CType(4, Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType)) As Mellaria.SAF.SAFTypeLibNET.ISAFObject
+	Public Function InitObject(ByVal pQuery As String, Optional ByVal pOrder As String = "", Optional ByVal pFilter As String = "", Optional ByVal pFields As String = "", Optional ByVal pType As Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType = Mellaria.SAF.SAFTypeLibNET.SAFRecordSetType.conOpenCompat) As Mellaria.SAF.SAFTypeLibNET.ISAFObject
 		Return ISAFServer_InitObject(pQuery, pOrder, pFilter, pFields, pType)
 	End Function
 

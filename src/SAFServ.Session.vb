@@ -66,7 +66,7 @@ Partial Public Class SAFServ
             ' The stored structure date is compared with the program's as whole OADate days. CInt
             ' rounds to the nearest day, so 45000.75 counts as 45001. A database changed after the
             ' date this program knows is closed and rejected.
-            lCheckSum = .GetOption(0, "Database", "LastStrucChange", "0", False)
+            lCheckSum = .GetOption(SAFOptionModeEnum.safSystemOption, "Database", "LastStrucChange", "0", False)
 
             If lCheckSum > CInt(StructureModificationDate.ToOADate) Then
                 .SAFClose()
