@@ -13,7 +13,7 @@ Partial Public Class SAFServ
 		Dim qIdx As Integer
 		Dim descr As String
 		Dim nr As Integer
-		Dim firstTrie As Boolean
+		Dim retried As Boolean
 		On Error Resume Next
 		Do
 			' Explicit SQL, or the no-init flag, opens a generic ISAFObject that carries the text
@@ -55,21 +55,21 @@ queryOK:
 						If InStr(1, pFields, "{", vbBinaryCompare) > 0 Then
 							'preserve "," inside {}
 							Dim tfl() As String
-							Dim plan As String
+							Dim merged As String
 							tfl = Split(pFields, ",", , vbBinaryCompare)
 							ReDim fl(UBound(tfl))
 							idx = 0
 							For qIdx = 0 To UBound(tfl)
 								If AscW(tfl(qIdx)) = 123 Then 'Asc("{")
-									plan = tfl(qIdx)
+									merged = tfl(qIdx)
 									For j = qIdx To UBound(tfl)
 										If InStr(1, tfl(j), "}", vbBinaryCompare) > 0 Then Exit For
-										plan = plan & "," & tfl(j + 1)
+										merged = merged & "," & tfl(j + 1)
 									Next
 									' Skip the pieces already merged; idx counts the output
 									' entries and is used below to trim fl.
 									qIdx = j
-									fl(idx) = plan
+									fl(idx) = merged
 								Else
 									fl(idx) = tfl(qIdx)
 								End If
@@ -94,9 +94,9 @@ queryOK:
 			End If
 			' When no object came back, the name is retried once as "SELECT * FROM name", which
 			' takes the SQL branch above. A second miss exits the loop and returns Nothing.
-			If Not firstTrie Then
+			If Not retried Then
 				pQuery = "SELECT * FROM " & pQuery
-				firstTrie = True
+				retried = True
 			Else
 				Exit Do
 			End If
@@ -114,31 +114,25 @@ initFailed:
 	End Function
 
 	Private Sub CreateDatabase(ByRef dataPath As String, ByRef dataName As String, Optional ByVal dataType As DBTypeEnum = SAFTypeLibNET.DBTypeEnum.conDBSAF, Optional ByRef user As String = "", Optional ByRef userInfo As String = "")
-		Dim tUser As String
-		Dim tInfo As String
-		Dim cC As String
+		Dim dataSource As String
 		Dim nr As Integer
 		Dim descr As String
 		If Not mCallBack Is Nothing Then
 			mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStartProgress, "Andmebaasi tekitamine...", 2)
 			mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStepProgress, "")
 		End If
-		Dim oC As SAFTypeLibNET.ISAFConnect
+		Dim keptConnect As SAFTypeLibNET.ISAFConnect
 		' The current connection is kept and put back at the end, so the new database uses its own
 		' connection.
-		oC = mSAFConnect
+		keptConnect = mSAFConnect
 		Select Case dataType
 			Case SAFTypeLibNET.DBTypeEnum.conDBMSSQL
-				tUser = user
-				tInfo = userInfo
 				mSAFConnect = System.Activator.CreateInstanceFrom( _
 					"SAFSQLServerNETF.dll", "SAFSQLServerNETF.SAFSQLConnect").Unwrap
-				cC = dataPath & dataName
+				dataSource = dataPath & dataName
 			Case SAFTypeLibNET.DBTypeEnum.MSSQL_OLE_DB_2019
-				tUser = user
-				tInfo = userInfo
 				mSAFConnect = New SAFSQLServer.SAFSQLConnect
-				cC = dataPath & dataName
+				dataSource = dataPath & dataName
 			' Only the two handled types create anything; any other type returns without changes.
 			Case Else
 				Exit Sub
@@ -154,11 +148,11 @@ initFailed:
 		End If
 
 		Notify("")
-		mSAFConnect.CreateDatabase(dataPath, dataName, tUser, tInfo, dataType)
+		mSAFConnect.CreateDatabase(dataPath, dataName, user, userInfo, dataType)
 		Notify("")
 		' A failed SAFInit is ignored here, and the build steps below still run.
 		On Error Resume Next
-		mSAFConnect.SAFInit(cC, tUser, tInfo, True, dataType)
+		mSAFConnect.SAFInit(dataSource, user, userInfo, True, dataType)
 		On Error GoTo err_
 		' User tables are built first, then system tables, then indexes, views and stored
 		' procedures.
@@ -166,17 +160,17 @@ initFailed:
 		CreateSAFSystem()
 		CreateSAFQueries()
 		' 2 ^ 20 - 1 = 1048575, which sets the low 20 access bits.
-		mSAFConnect.SAFUser.Add(tUser, tInfo, CType(2 ^ 20 - 1, SAFTypeLibNET.AccessTypeEnum), True)
+		mSAFConnect.SAFUser.Add(user, userInfo, CType(2 ^ 20 - 1, SAFTypeLibNET.AccessTypeEnum), True)
 		' This update has no WHERE clause, so it applies to every row in SAFUser.
 		mSAFConnect.ExecuteSQL("UPDATE SAFUser SET SAFIndex = 'Admin'")
 		mSAFConnect.SAFClose()
-		mSAFConnect = oC
+		mSAFConnect = keptConnect
 		Exit Sub
 err_:
 		nr = Err.Number
 		descr = Err.Description
 		mSAFConnect.SAFClose()
-		mSAFConnect = oC
+		mSAFConnect = keptConnect
 		Err.Raise(nr, , descr)
 	End Sub
 
@@ -184,23 +178,23 @@ err_:
 		Dim i As Integer
 		Dim s As String
 		Dim e As Integer
-		Dim pSh As String
+		Dim stepName As String
 		Dim obj As SAFTypeLibNET.ISAFObject
 		Dim params As SAFParamsTypeLib.ISAFParams
 		Dim par As SAFParamsTypeLib.ISAFParams
 		Dim tList() As String
-		Dim pT As Boolean
+		Dim hasTableList As Boolean
 		On Error GoTo err_
 		' A "Tables" list limits only the index pass; the view and stored procedure passes still
 		' cover every table.
 		If Not (pParams Is Nothing) Then
 			If pParams.Exists("Tables") Then
 				tList = Split(ParamsValue(pParams, "Tables"), ",", , vbTextCompare)
-				pT = True
+				hasTableList = True
 			End If
 		End If
 		If Not mCallBack Is Nothing Then
-			If Not pT Then
+			If Not hasTableList Then
 				' Three passes over all tables, plus the first step. For example, 10 tables give
 				' 31 steps.
 				mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStartProgress, "Seoste uuendamine...", mSAFTables.Count * 3 + 1)
@@ -210,28 +204,28 @@ err_:
 			mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStepProgress, "")
 		End If
 		mNoKeyCheck = True
-		' pSh names the current step so the error handler can add it to the message.
-		pSh = "Delete Stored Procs"
+		' The error handler adds the name of the current step to the message.
+		stepName = "Delete Stored Procs"
 		mSAFConnect.Execute("DeleteStoredProcs")
 		' Foreign keys are dropped only for a full rebuild.
-		If Not pT Then
-			pSh = "Delete Foreign Keys"
+		If Not hasTableList Then
+			stepName = "Delete Foreign Keys"
 			mSAFConnect.Execute("DeleteForeignKeys")
 		End If
 		' Normal table checks
 		Notify("")
 		params = ISAFServer_newISAFParams()
 		ParamsValue(params, "Action") = "Update_Index"
-		If Not pT Then
+		If Not hasTableList Then
 			For Each par In mSAFTables
-				pSh = "Update Index - " & par.Name
+				stepName = "Update Index - " & par.Name
 				obj = ISAFServer_NewObject(CStr(par.Name))
 				obj.Execute("UpdateTableStruc", params)
 				Notify("")
 			Next
 		Else
 			For e = LBound(tList) To UBound(tList)
-				pSh = "Update Index - " & tList(e)
+				stepName = "Update Index - " & tList(e)
 				obj = ISAFServer_NewObject(tList(e))
 				obj.Execute("UpdateTableStruc", params)
 				Notify("")
@@ -239,17 +233,17 @@ err_:
 		End If
 		ParamsValue(params, "Action") = "Update_View"
 		For Each par In mSAFTables
-			pSh = "Update View - " & par.Name
+			stepName = "Update View - " & par.Name
 			obj = ISAFServer_NewObject(CStr(par.Name))
 			obj.Execute("UpdateTableStruc", params)
 			Notify("")
 		Next
 		' Stored procedures are created again only after all views have been updated.
-		pSh = "Create Stored Procs"
+		stepName = "Create Stored Procs"
 		mSAFConnect.Execute("CreateStoredProcs")
 		ParamsValue(params, "Action") = "Update_StoredProcs"
 		For Each par In mSAFTables
-			pSh = "Update StoredProcs - " & par.Name
+			stepName = "Update StoredProcs - " & par.Name
 			obj = ISAFServer_NewObject(CStr(par.Name))
 			obj.Execute("UpdateTableStruc", params)
 			Notify("")
@@ -263,14 +257,14 @@ err_:
 		i = Err.Number
 		' The error is raised again with its original number, and the step name is added to the
 		' text.
-		s = "CreateSAFQueries [" & pSh & "] " & Err.Description
+		s = "CreateSAFQueries [" & stepName & "] " & Err.Description
 		Err.Raise(i, , s)
 	End Sub
 
 	Private Sub CreateSAFDatabase()
 		Dim i As Integer
 		Dim s As String
-		Dim pSh As String
+		Dim stepName As String
 		Dim obj As SAFTypeLibNET.ISAFObject
 		Dim params As SAFParamsTypeLib.ISAFParams
 		Dim par As SAFParamsTypeLib.ISAFParams
@@ -282,9 +276,9 @@ err_:
 			mCallBack.Notify(1001, Mellaria.SAF.SAFTypeLibNET.enuSAFNotifies.conSAFStepProgress, "")
 		End If
 		mNoKeyCheck = True
-		pSh = "Delete Stored Procs"
+		stepName = "Delete Stored Procs"
 		mSAFConnect.Execute("DeleteStoredProcs")
-		pSh = "Delete Foreign Keys"
+		stepName = "Delete Foreign Keys"
 		mSAFConnect.Execute("DeleteForeignKeys")
 		Notify("")
 		params = ISAFServer_newISAFParams()
@@ -292,7 +286,7 @@ err_:
 		For Each par In mSAFTables
 			' Tables flagged SystemTable are skipped here and built in CreateSAFSystem.
 			If Not CBool(ParamsValue(par, "SystemTable")) Then
-				pSh = par.Name
+				stepName = par.Name
 				obj = ISAFServer_NewObject(CStr(par.Name))
 				obj.Execute("UpdateTableStruc", params)
 			End If
@@ -302,14 +296,14 @@ err_:
 		Exit Sub
 err_:
 		i = Err.Number
-		s = "CreateSAFDatabase [" & pSh & "] " & Err.Description
+		s = "CreateSAFDatabase [" & stepName & "] " & Err.Description
 		Err.Raise(i, , s)
 	End Sub
 
 	Private Sub CreateSAFSystem()
 		Dim i As Integer
 		Dim s As String
-		Dim pSh As String
+		Dim stepName As String
 		Dim obj As SAFTypeLibNET.ISAFObject
 		Dim params As SAFParamsTypeLib.ISAFParams
 		Dim par As SAFParamsTypeLib.ISAFParams
@@ -322,7 +316,7 @@ err_:
 		ParamsValue(params, "Action") = "Update_Table"
 		For Each par In mSAFTables
 			If ParamsValue(par, "SystemTable") Then
-				pSh = par.Name
+				stepName = par.Name
 				obj = ISAFServer_NewObject(CStr(par.Name))
 				obj.Execute("UpdateTableStruc", params)
 			End If
@@ -331,7 +325,7 @@ err_:
 		Exit Sub
 err_:
 		i = Err.Number
-		s = "CreateSAFSystem [" & pSh & "] " & Err.Description
+		s = "CreateSAFSystem [" & stepName & "] " & Err.Description
 		Err.Raise(i, , s)
 	End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class SAFServ
 
 
     Private Function ISAFServer_SAFInit(ByVal dataSource As String, Optional ByVal user As String = "", Optional ByVal info As String = "", Optional ByVal exclusiveOpen As Boolean = False, Optional ByVal dbType As DBTypeEnum = DBTypeEnum.JET) As Boolean Implements ISAFServer.SAFInit
-        Dim lCheckSum As Integer
+        Dim lastStrucChange As Integer
 
         ' An empty login marker becomes "1". With "1" the duplicate-user query excludes no marker,
         ' so every other active session with the same name counts.
@@ -66,9 +66,9 @@ Partial Public Class SAFServ
             ' The stored structure date is compared with the program's as whole OADate days. CInt
             ' rounds to the nearest day, so 45000.75 counts as 45001. A database changed after the
             ' date this program knows is closed and rejected.
-            lCheckSum = .GetOption(SAFOptionModeEnum.safSystemOption, "Database", "LastStrucChange", "0", False)
+            lastStrucChange = .GetOption(SAFOptionModeEnum.safSystemOption, "Database", "LastStrucChange", "0", False)
 
-            If lCheckSum > CInt(StructureModificationDate.ToOADate) Then
+            If lastStrucChange > CInt(StructureModificationDate.ToOADate) Then
                 .SAFClose()
                 mSAFConnect = Nothing
 
