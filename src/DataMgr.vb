@@ -126,35 +126,34 @@ Public Class DataMgr
 		Try
 			Dim data As New DataContainer
 			Dim field As ISAFField
-			Dim ignoreFields As New List(Of String)
+			Dim exportFields As New List(Of String)
 			Dim queryObject As String = ""
 			Dim queryLink As Boolean = False
 			Dim queryRecord As ISAFObject = Nothing
 			Dim r As Dictionary(Of String, Object)
-			Dim l As ISAFObject = ob
 			data.Action = action
-			data.TableName = l.SAFType
+			data.TableName = ob.SAFType
 			data.Options = New Dictionary(Of String, LinkContainer)(StringComparer.OrdinalIgnoreCase)
 			data.UpdateFields = Split(updateFields.ToUpper, ",")
-			Select Case l.SAFType
+			Select Case ob.SAFType
 				Case "BQListRow", "BQStatmCondition"
 					queryLink = True
 					queryObject = "BQList"
-					queryRecord = l.SAFConnect.Parent.NewObject("BBookingRow")
+					queryRecord = ob.SAFConnect.Parent.NewObject("BBookingRow")
 				Case "WQListRow", "WQListRow2", "WQStatmCondition"
 					queryLink = True
 					queryObject = "WQList"
-					queryRecord = l.SAFConnect.Parent.NewObject("WDocumentRow")
+					queryRecord = ob.SAFConnect.Parent.NewObject("WDocumentRow")
 			End Select
 
-			For Each field In l.Fields
+			For Each field In ob.Fields
 				If _ignore.Contains(field.Name) Then Continue For
 				If Left(field.Name, 2) <> "ID" AndAlso Not CBool(field.Attributes(ISAFFieldAttributeEnum.SAF_FauAutoIncrement)) Then
-					If l.SAFType <> "GRReport" OrElse (field.Name <> "Copies" AndAlso field.Name <> "Picture" AndAlso field.Name <> "DefaultPrinter" AndAlso field.Name <> "DontShow" AndAlso field.Name <> "Description") Then
-						If l.SAFType <> "SAFShortCut" OrElse field.Name <> "Comments" Then
-							If l.SAFType <> "BRAccInf" OrElse (field.Name <> "SQL_insert" AndAlso field.Name <> "SQL_update") Then
+					If ob.SAFType <> "GRReport" OrElse (field.Name <> "Copies" AndAlso field.Name <> "Picture" AndAlso field.Name <> "DefaultPrinter" AndAlso field.Name <> "DontShow" AndAlso field.Name <> "Description") Then
+						If ob.SAFType <> "SAFShortCut" OrElse field.Name <> "Comments" Then
+							If ob.SAFType <> "BRAccInf" OrElse (field.Name <> "SQL_insert" AndAlso field.Name <> "SQL_update") Then
 								If field.Name <> "TS" Then
-									ignoreFields.Add(field.Name.ToUpper)
+									exportFields.Add(field.Name.ToUpper)
 								End If
 							End If
 						End If
@@ -166,56 +165,56 @@ Public Class DataMgr
 					If Not _linkObjects.ContainsKey(field.LinkObject) Then
 						_linkObjects.Add(field.LinkObject, False)
 						Try
-							Dim linkObject = l.SAFConnect.Parent.NewObject(field.LinkObject)
+							Dim linkObject = ob.SAFConnect.Parent.NewObject(field.LinkObject)
 							If linkObject.Fields.Exists("SAFIndex") Then _linkObjects(field.LinkObject) = True
 						Catch
 						End Try
 					End If
 				End If
 			Next
-			If l.SAFType = "FQDescRow" Then ignoreFields.Add("FRDESCRIPTION")
+			If ob.SAFType = "FQDescRow" Then exportFields.Add("FRDESCRIPTION")
 
 			data.Rows = New List(Of Dictionary(Of String, Object))
 			data.Links = New List(Of Dictionary(Of String, String))
-			l.Attributes(ISAFObjectAttributeEnum.SAF_OaForceFBRead) = True
-			l.FirstRec()
-			While Not l.EOF
-				Dim id As String = Convert.ToString(l.Field("SAFIndex"))
+			ob.Attributes(ISAFObjectAttributeEnum.SAF_OaForceFBRead) = True
+			ob.FirstRec()
+			While Not ob.EOF
+				Dim id As String = Convert.ToString(ob.Field("SAFIndex"))
 				If id <> "" AndAlso id <> "0" Then
 					r = New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 					Dim linkrecord As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-					For Each field In l.Fields
+					For Each field In ob.Fields
 						If _ignore.Contains(field.Name) Then Continue For
 						If field.FType = SAFDataType.SAF_DTfulLink Then
 
 							Try
 								If Not _linkObjects(field.LinkObject) Then Continue For
-								Dim linkField As String = If(field.LinkObject = l.SAFType, field.LinkProperty.Name, field.LinkProperty.Value)
+								Dim linkField As String = If(field.LinkObject = ob.SAFType, field.LinkProperty.Name, field.LinkProperty.Value)
 								If linkField = "ID" Then Continue For
-								If (field.LinkAttributes And CInt(ISAFField.SAFLinkAttr.SAF_LatCodeIDLink)) = ISAFField.SAFLinkAttr.SAF_LatCodeIDLink Then
-									Dim otherRecord As ISAFObject = l.SAFConnect.Parent.InitObject("SELECT SAFIndex FROM " & field.LinkObject & " WHERE ID = " & l.Field(linkField), "", "", "", SAFRecordSetType.SAF_RstInquiry)
+								If (field.LinkAttributes And ISAFField.SAFLinkAttr.SAF_LatCodeIDLink) = ISAFField.SAFLinkAttr.SAF_LatCodeIDLink Then
+									Dim otherRecord As ISAFObject = ob.SAFConnect.Parent.InitObject("SELECT SAFIndex FROM " & field.LinkObject & " WHERE ID = " & ob.Field(linkField), "", "", "", SAFRecordSetType.SAF_RstInquiry)
 									If Not otherRecord.EOF Then linkrecord.Add(field.LinkObject & "#" & linkField, otherRecord.Field("SAFIndex"))
-								ElseIf Not String.IsNullOrWhiteSpace(l.Field(field.Name & ".SAFIndex")) Then
-									linkrecord.Add(field.LinkObject & "#" & linkField, l.Field(field.Name & ".SAFIndex"))
+								ElseIf Not String.IsNullOrWhiteSpace(ob.Field(field.Name & ".SAFIndex")) Then
+									linkrecord.Add(field.LinkObject & "#" & linkField, ob.Field(field.Name & ".SAFIndex"))
 								End If
 
 							Catch
 							End Try
 
-						ElseIf ignoreFields.Contains(field.Name) Then
+						ElseIf exportFields.Contains(field.Name) Then
 							r.Add(field.Name, Me.FieldValue(ob, field))
 						End If
 					Next
 
-					If l.SAFType = "SAFOption" OrElse l.SAFType = "SAFUserOption" Then
-						Dim tableName As String = l.Field("OptValue")
+					If ob.SAFType = "SAFOption" OrElse ob.SAFType = "SAFUserOption" Then
+						Dim optValue As String = ob.Field("OptValue")
 						Dim v As Double = 0
-						If Double.TryParse(tableName, v) Then
-							If l.Field("Category") <> "SAFLanguage" OrElse l.Field("Name") <> "SAFLanguage" Then
+						If Double.TryParse(optValue, v) Then
+							If ob.Field("Category") <> "SAFLanguage" OrElse ob.Field("Name") <> "SAFLanguage" Then
 
 								Dim linktable As String = ""
-								If l.SAFType = "SAFUserOption" Then
-									Select Case l.Field("Category")
+								If ob.SAFType = "SAFUserOption" Then
+									Select Case ob.Field("Category")
 										Case "Default_BRAccount"
 											linktable = "BRAccount"
 										Case "Default_GRArticle"
@@ -223,24 +222,24 @@ Public Class DataMgr
 										Case "DocumentForms", "RegisterForms"
 											linktable = "SAFForms"
 										Case Else
-											If l.SAFConnect.Parent.TableInfos.Exists(l.Field("Name")) Then
-												linktable = l.Field("Name")
-											ElseIf l.Field("Name") Like "*DocType*" Then
+											If ob.SAFConnect.Parent.TableInfos.Exists(ob.Field("Name")) Then
+												linktable = ob.Field("Name")
+											ElseIf ob.Field("Name") Like "*DocType*" Then
 												linktable = "GRDocType"
-											ElseIf l.Field("Name") Like "*Series*" Then
+											ElseIf ob.Field("Name") Like "*Series*" Then
 												linktable = "GRDocSeries"
-											ElseIf Right(l.Field("Name"), 7) = "Account" Then
+											ElseIf Right(ob.Field("Name"), 7) = "Account" Then
 												linktable = "BRAccount"
-											ElseIf Left(l.Field("Name"), 5) = "Store" Then
+											ElseIf Left(ob.Field("Name"), 5) = "Store" Then
 												linktable = "DRStore"
 											Else
-												Select Case Trim(l.Field("Name"))
+												Select Case Trim(ob.Field("Name"))
 													Case "ConsignmDForm", "InvoiceForm", "CashDocForm", "BankDocForm", "BookingReport", "SendInvoiceForm"
 														linktable = "GRReport"
 													Case Else
-														If Trim(l.Field("Name")) Like "*Form" Then
+														If Trim(ob.Field("Name")) Like "*Form" Then
 															linktable = "SAFForms"
-														ElseIf Trim(l.Field("Name")) Like "*Report" Then
+														ElseIf Trim(ob.Field("Name")) Like "*Report" Then
 															linktable = "GRReport"
 														End If
 												End Select
@@ -248,19 +247,19 @@ Public Class DataMgr
 											End If
 									End Select
 								Else
-									Select Case l.Field("Category")
+									Select Case ob.Field("Category")
 										Case "GRCurrency"
 											linktable = "GRCurrency"
 									End Select
 
 								End If
 								If linktable <> "" Then
-									Dim p As ISAFParams = ParamsObject(l.SAFConnect.Parent.TableInfos, linktable)
+									Dim p As ISAFParams = ParamsObject(ob.SAFConnect.Parent.TableInfos, linktable)
 									If Not IsNothing(p) AndAlso p.Count > 0 Then
 										Try
-											Dim rec As ISAFObject = l.SAFConnect.Parent.InitObject("SELECT SAFIndex FROM " & p.Name & " WHERE ID=" & l.Field("OptValue"), "", "", "", SAFRecordSetType.SAF_RstInquiry)
+											Dim rec As ISAFObject = ob.SAFConnect.Parent.InitObject("SELECT SAFIndex FROM " & p.Name & " WHERE ID=" & ob.Field("OptValue"), "", "", "", SAFRecordSetType.SAF_RstInquiry)
 											If Not IsNothing(rec) AndAlso Not rec.EOF AndAlso rec.Field("SAFIndex") <> "" Then
-												data.Options.Add(l.Field("SAFIndex"), New LinkContainer(p.Name, rec.Field("SAFIndex")))
+												data.Options.Add(ob.Field("SAFIndex"), New LinkContainer(p.Name, rec.Field("SAFIndex")))
 											Else
 												r("OptValue") = "0"
 											End If
@@ -271,24 +270,23 @@ Public Class DataMgr
 								End If
 							End If
 						End If
-					ElseIf l.SAFType = "FQDescRow" Then
-						r.Add("FRDESCRIPTION.SAFINDEX", CStr(l.Field("FRDESCRIPTION.SAFINDEX")))
+					ElseIf ob.SAFType = "FQDescRow" Then
+						r.Add("FRDESCRIPTION.SAFINDEX", CStr(ob.Field("FRDESCRIPTION.SAFINDEX")))
 					ElseIf queryLink Then
-						Dim f As String = l.Field("Field")
+						Dim f As String = ob.Field("Field")
 						If Right(f, 5) = ".Code" Then f = Left(f, Len(f) - 5) & ".SAFIndex"
-						linkrecord.Add("QueryLink", Replace(QueryIDToCode(f, l.Field("Condition"), l.Field("Argument"), queryRecord, queryObject), "", """"))
+						linkrecord.Add("QueryLink", Replace(QueryIDToCode(f, ob.Field("Condition"), ob.Field("Argument"), queryRecord, queryObject), "", """"))
 					End If
 					data.Rows.Add(r)
 					If linkrecord.Count > 0 Then
-						linkrecord.Add("SAFIndex", l.Field("SAFIndex"))
+						linkrecord.Add("SAFIndex", ob.Field("SAFIndex"))
 						data.Links.Add(linkrecord)
 					End If
 
 
 				End If
-				l.NextRec()
+				ob.NextRec()
 			End While
-			l = Nothing
 
 			Return JsonConvert.SerializeObject(data, Formatting.Indented)
 
@@ -691,21 +689,21 @@ Public Class DataMgr
 
 			Console.WriteLine("Importing StoredProc")
 			Dim autoId As Integer = 1000
-			Dim l As New SortedDictionary(Of Integer, String)
+			Dim scripts As New SortedDictionary(Of Integer, String)
 			For Each sqlFile As String In IO.Directory.GetFiles(tempDir, "*.sql")
 
 				Dim sqlName = sqlFile.Substring(sqlFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
 				Dim pos2 As Integer = GetProfileString(sqlName.Substring(0, sqlName.LastIndexOf(".", StringComparison.Ordinal)), "Position", "-1")
 				If pos2 = -1 Then
-					l.Add(autoId, sqlFile)
+					scripts.Add(autoId, sqlFile)
 					autoId += 1
 				Else
-					l.Add(pos2, sqlFile)
+					scripts.Add(pos2, sqlFile)
 				End If
 			Next
 
-			For Each sqlFile As String In l.Values
+			For Each sqlFile As String In scripts.Values
 
 				args = New NotifyEventArgs
 				args.MessageType = NotifyEventArgs.MessageTypeEnum.ImportSQL
@@ -775,9 +773,9 @@ Public Class DataMgr
 		Try
 
 			If My.Computer.FileSystem.FileExists(toFile) Then My.Computer.FileSystem.DeleteFile(toFile)
-			Dim fingerPrint As String = Mid(fromFolder, InStrRev(fromFolder, IO.Path.DirectorySeparatorChar) + 1)
+			Dim filePattern As String = Mid(fromFolder, InStrRev(fromFolder, IO.Path.DirectorySeparatorChar) + 1)
 			fromFolder = Left(fromFolder, InStrRev(fromFolder, IO.Path.DirectorySeparatorChar))
-			Dim files As String() = IO.Directory.GetFiles(fromFolder, If(fingerPrint = "", "*.*", fingerPrint))
+			Dim files As String() = IO.Directory.GetFiles(fromFolder, If(filePattern = "", "*.*", filePattern))
 
 			Dim zip As New ZipFile()
 			zip.Name = toFile
