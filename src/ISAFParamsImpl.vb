@@ -20,7 +20,7 @@ Public Class ISAFParamsImpl
 	End Sub
 	
 	Private Function ISAFParams_Count() As Integer Implements _ISAFParams.Count
-		If (Not mParams Is Nothing) Then ISAFParams_Count = CInt(mParams.Count)
+		If (Not mParams Is Nothing) Then ISAFParams_Count = mParams.Count
 	End Function
 	
 	Private Function ISAFParams_Exists(ByVal pName As String) As Boolean Implements _ISAFParams.Exists

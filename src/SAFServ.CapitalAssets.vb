@@ -1,7 +1,6 @@
 Imports Mellaria.SAF.SAFParamsTypeLib
 Imports Mellaria.SAF.ServFunctions.SAFServFunctions
 Imports Mellaria.SAFParams
-Imports CxxPr = Mellaria.SAF.ServFunctions.SAFServFunctions
 Imports Mellaria.SAF.SAFTypeLibNET
 
 

@@ -13,7 +13,7 @@ Partial Public Class SAFServ
 
 
 
-#Region "Old Table Structures"
+#Region "Fill Tables Info"
     ''' <summary>
     ''' Registers the manufacturing tables in mSAFTables. Every table here gets the same two
     ''' entries: CanAdminister False and SystemDLL "SAFManufacturing". A table added to this list
