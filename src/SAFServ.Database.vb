@@ -114,7 +114,6 @@ initFailed:
 	End Function
 
 	Private Sub CreateDatabase(ByRef dataPath As String, ByRef dataName As String, Optional ByVal dataType As DBTypeEnum = SAFTypeLibNET.DBTypeEnum.conDBSAF, Optional ByRef user As String = "", Optional ByRef userInfo As String = "")
-		Dim dataSource As String
 		Dim nr As Integer
 		Dim descr As String
 		If Not mCallBack Is Nothing Then
@@ -129,10 +128,8 @@ initFailed:
 			Case SAFTypeLibNET.DBTypeEnum.conDBMSSQL
 				mSAFConnect = System.Activator.CreateInstanceFrom( _
 					"SAFSQLServerNETF.dll", "SAFSQLServerNETF.SAFSQLConnect").Unwrap
-				dataSource = dataPath & dataName
 			Case SAFTypeLibNET.DBTypeEnum.MSSQL_OLE_DB_2019
 				mSAFConnect = New SAFSQLServer.SAFSQLConnect
-				dataSource = dataPath & dataName
 			' Only the two handled types create anything; any other type returns without changes.
 			Case Else
 				Exit Sub
@@ -152,7 +149,7 @@ initFailed:
 		Notify("")
 		' A failed SAFInit is ignored here, and the build steps below still run.
 		On Error Resume Next
-		mSAFConnect.SAFInit(dataSource, user, userInfo, True, dataType)
+		mSAFConnect.SAFInit(dataPath & dataName, user, userInfo, True, dataType)
 		On Error GoTo err_
 		' User tables are built first, then system tables, then indexes, views and stored
 		' procedures.
