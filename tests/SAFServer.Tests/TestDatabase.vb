@@ -1,3 +1,6 @@
+' Mono can fail to load a type when test classes run side by side, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Makes a new database for a test, the way a host does, and opens sessions on it.</summary>
 Friend Module TestDatabase
 
