@@ -6,6 +6,7 @@ Imports System.Data
 Imports Mellaria.SAF.SAFTypeLibNET
 Imports Mellaria.SAF.SAFParamsTypeLib
 Imports Mellaria.SAF.SAFSQLServer
+Imports Mellaria.SAF.ServFunctions.SAFServFunctions
 
 Namespace Mellaria.SAF.SAFSystem
 
@@ -58,9 +59,9 @@ Namespace Mellaria.SAF.SAFSystem
         Public Function Execute(ByVal name As String, Optional ByVal params As ISAFParams = Nothing) As Object Implements ISAFObject.Execute
             Select Case name
                 Case "PrepareFields"
-                    mFieldList = CType(CType(params.Item("FieldList"), ISAFParams).Item(""), String())
+                    mFieldList = CType(ParamsValue(params, "FieldList"), String())
                 Case "UpdateTableStruc"
-                    UpdateTableStruc(CStr(CType(params.Item("Action"), ISAFParams).Item("")))
+                    UpdateTableStruc(CStr(ParamsValue(params, "Action")))
             End Select
             Return Nothing
         End Function

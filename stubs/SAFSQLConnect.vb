@@ -7,6 +7,7 @@ Imports Mono.Data.Sqlite
 Imports Mellaria.SAF.SAFTypeLibNET
 Imports Mellaria.SAF.SAFParamsTypeLib
 Imports Mellaria.SAF.SAFSQLServer.SQLiteDialect
+Imports Mellaria.SAF.ServFunctions.SAFServFunctions
 
 #If NETF Then
 Namespace SAFSQLServerNETF
@@ -107,12 +108,12 @@ Namespace Mellaria.SAF.SAFSQLServer
         Public Function Execute(ByVal name As String, Optional ByVal params As ISAFParams = Nothing) As Object Implements ISAFConnect.Execute
             Select Case name
                 Case "AppName"
-                    If params IsNot Nothing Then mAppName = CStr(ParamValue(params, "AppName"))
+                    If params IsNot Nothing Then mAppName = CStr(ParamsValue(params, "AppName"))
                     Return mAppName
                 Case "Translate"
-                    Dim text As String = CStr(ParamValue(params, "Text"))
+                    Dim text As String = CStr(ParamsValue(params, "Text"))
                     If Not TableExists("SAFLanguage") Then Return text
-                    Dim t As DataTable = Query("SELECT Translation FROM SAFLanguage WHERE Text = @p0 AND FromLang = @p1 AND ToLang = @p2", text, CInt(ParamValue(params, "From")), CInt(ParamValue(params, "To")))
+                    Dim t As DataTable = Query("SELECT Translation FROM SAFLanguage WHERE Text = @p0 AND FromLang = @p1 AND ToLang = @p2", text, CInt(ParamsValue(params, "From")), CInt(ParamsValue(params, "To")))
                     Return If(t.Rows.Count = 0, text, CStr(t.Rows(0)(0)))
                 Case "IsMSDE", "IsEvaluation"
                     Return False
@@ -120,7 +121,7 @@ Namespace Mellaria.SAF.SAFSQLServer
                     ' SQLite has no stored procedures, and its foreign keys live in the tables.
                     Return Nothing
                 Case "ExecuteSQLScript"
-                    Dim script As String = IO.File.ReadAllText(CStr(ParamValue(params, "FileName")))
+                    Dim script As String = IO.File.ReadAllText(CStr(ParamsValue(params, "FileName")))
                     For Each batch As String In Text.RegularExpressions.Regex.Split(script, "^\s*GO\s*$", Text.RegularExpressions.RegexOptions.Multiline Or Text.RegularExpressions.RegexOptions.IgnoreCase)
                         If batch.Trim() <> "" Then Run(batch)
                     Next
@@ -128,15 +129,10 @@ Namespace Mellaria.SAF.SAFSQLServer
                 Case "BalanceMode"
                     Return CInt(GetOption(0, "Database", "BalanceMode", 0, False))
                 Case "SetBalanceMode"
-                    SetOption(0, "Database", "BalanceMode", ParamValue(params, "Mode"))
+                    SetOption(0, "Database", "BalanceMode", ParamsValue(params, "Mode"))
                     Return Nothing
             End Select
             Return Nothing
-        End Function
-
-        Private Shared Function ParamValue(ByVal params As ISAFParams, ByVal name As String) As Object
-            If params Is Nothing OrElse Not params.Exists(name) Then Return Nothing
-            Return CType(params.Item(name), ISAFParams).Item("")
         End Function
 
         Private Function Command(ByVal sql As String, ByVal values() As Object) As SqliteCommand
