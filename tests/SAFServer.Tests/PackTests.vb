@@ -4,12 +4,6 @@ Public Class PackTests
 
     Private Shared ReadOnly Sep As String = IO.Path.DirectorySeparatorChar
 
-    Private Shared Function NewFolder() As String
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "safpack-" & Guid.NewGuid().ToString("N")) & Sep
-        IO.Directory.CreateDirectory(folder)
-        Return folder
-    End Function
-
     <Fact>
     Public Sub PackedFilesUnpackTheSame()
         Dim folder As String = NewFolder()

@@ -13,9 +13,15 @@ Friend Module TestDatabase
         Return server
     End Function
 
-    Public Function Create(ByVal server As ISAFServer, Optional ByVal dataType As DBTypeEnum = DBTypeEnum.MSSQL_OLE_DB_2019, Optional ByVal callback As ISAFCallback = Nothing) As String
+    ''' <summary>A new empty folder under the temporary folder, ending in a separator.</summary>
+    Public Function NewFolder() As String
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "saftest-" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    Public Function Create(ByVal server As ISAFServer, Optional ByVal dataType As DBTypeEnum = DBTypeEnum.MSSQL_OLE_DB_2019, Optional ByVal callback As ISAFCallback = Nothing) As String
+        Dim folder As String = NewFolder()
         Dim params As ISAFParams = server.newISAFParams()
         ParamsValue(params, "DataPath") = folder
         ParamsValue(params, "DataName") = "test.db"
